@@ -372,11 +372,10 @@ Public Class Total
 
             Me.Urkei += itm.ExcludedUrkei + itm.IncludedUrkei + itm.ExemptUrkei
         Next
-        Dim r0 As Decimal = 0D
-        ' With no sales r0 stays 0, so SNebk is 0 and the rate amounts keep their undiscounted
+        Dim urkei0 As Decimal = Me.Urkei
+        ' With no sales urkei0 is 0, so SNebk is 0 and the rate amounts keep their undiscounted
         ' values.
         If Not Urkei = 0 Then
-            r0 = psnebk / Urkei
             ' IppanUrkei and SyomouUrkei are rebuilt from the discounted per-rate amounts. The
             ' tax-free checks later read these post-discount totals, not the raw line sums.
             Me.IppanUrkei = 0
@@ -418,10 +417,10 @@ Public Class Total
         ' Urkei is summed again because a tax-included line judged tax-free moves from
         ' decURKES to decURKEN, so the total can change.
         Me.Urkei = Me.excludedUrkei + Me.includedUrkei + Me.exemptUrkei
-        ' The discount ratio is taken from the first-pass total and reapplied to the new
-        ' total. Example: psnebk 100 on 1000 gives r0 0.1; a new Urkei of 950 gives SNebk 95
-        ' before rounding.
-        Me.SNebk = fncRound(Me.Urkei * r0, 0, gint値引端数処理)
+        ' The discount keeps its share of the first-pass total (urkei0) on the new total,
+        ' multiplied before dividing so that an unchanged total gives psnebk exactly. Example:
+        ' psnebk 100 on 1000; a new Urkei of 950 gives SNebk 95 before rounding.
+        Me.SNebk = If(urkei0 = 0D, 0D, fncRound(Me.Urkei * psnebk / urkei0, 0, gint値引端数処理))
         Me.Tax = Decimal.Zero
         Dim r As Decimal
         If Not Me.Urkei = Decimal.Zero Then

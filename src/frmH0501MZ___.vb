@@ -118,7 +118,7 @@ Public Class frmH0501MZ_会計
         If genmMode <> 処理Mode.新規 Then
             Call fnc表示dgvGrid(gobjURTZ.mintT_Raed_Max)
 
-            Me.lbl残金額.Text = (Me.Total.d - Me.GetPayment()).ToString("#,0") '残金額を再計算する
+            Me.lbl残金額.Text = (Me.Total.Total - Me.GetPayment()).ToString("#,0") '残金額を再計算する
 
             ' The discount fields are locked again to match the tax-free state after loading.
             Me.LockSNebkAndTaxfree()
@@ -604,8 +604,8 @@ Public Class frmH0501MZ_会計
         lbl売価合計.Text = Me.Total.Urkei.ToString("#,0")
         txt小計値引.Text = Me.Total.SNebk.ToString("#,0")
         lblTtax.Text = Me.Total.Tax.ToString("#,0")
-        lbl伝票合計.Text = Me.Total.d.ToString("#,0")
-        lbl残金額.Text = (Me.Total.d - Me.GetPayment()).ToString("#,0") '残金額を再計算する
+        lbl伝票合計.Text = Me.Total.Total.ToString("#,0")
+        lbl残金額.Text = (Me.Total.Total - Me.GetPayment()).ToString("#,0") '残金額を再計算する
         '免税
         lblTotalIppan.Text = Me.Total.IppanUrkei.ToString("#,0")
         lblTotalIppanTax.Text = Me.Total.IppanTax.ToString("#,0")
@@ -725,7 +725,6 @@ Public Class frmH0501MZ_会計
         ' table's row order.
         Me.txtTender.Text = gdtbTENDER.Rows.Item(cboTender.SelectedIndex).Item("CD").ToString()
         Me.lblTenderNM.Text = gdtbTENDER.Rows.Item(cboTender.SelectedIndex).Item("NM").ToString()
-        Me.cboTender.Width -= Me.lblTenderNM.Width
         Me.txtCredit.Focus()
     End Sub
 
@@ -751,7 +750,6 @@ Public Class frmH0501MZ_会計
         ' The same index rule applies to gdtbCREDIT.
         Me.txtCredit.Text = gdtbCREDIT.Rows.Item(cboCredit.SelectedIndex).Item("CD").ToString()
         Me.lblCreditNM.Text = gdtbCREDIT.Rows.Item(cboCredit.SelectedIndex).Item("NM").ToString()
-        Me.cboCredit.Width -= Me.lblCreditNM.Width
         Me.txt回数.Focus()
     End Sub
 
@@ -776,7 +774,6 @@ Public Class frmH0501MZ_会計
         ' The same index rule applies to gdtbKAISUU.
         Me.txt回数.Text = gdtbKAISUU.Rows.Item(cbo回数.SelectedIndex).Item("CD").ToString()
         Me.lbl回数NM.Text = gdtbKAISUU.Rows.Item(cbo回数.SelectedIndex).Item("NM").ToString()
-        Me.cbo回数.Width -= Me.lbl回数NM.Width
         Me.txt回数.Focus()
     End Sub
 
@@ -842,7 +839,7 @@ Public Class frmH0501MZ_会計
         Me.dgv会計.Rows.Add(vntAddLine)
 
         LockSNebkAndTaxfree()
-        lbl残金額.Text = (Me.Total.d - Me.GetPayment()).ToString("#,0") '残金額を再計算する
+        lbl残金額.Text = (Me.Total.Total - Me.GetPayment()).ToString("#,0") '残金額を再計算する
         '入力OK？
         If lbl残金額.Text = "0" Then 'あり
             cntFP.mcntFPstrMsg = "残金が ｾﾞﾛ になりました。内容を確認し、F12 実行 出来ます。"
