@@ -60,8 +60,9 @@ Namespace NnsTextBox
         End Function
 
         ''' <summary>
-        ''' Enter で次のコントロールへ (フォームの KeyDown が Handled にしなかった時だけ)。先にこのコントロール
-        ''' を検証し、フォームの Validated がフォーカスを移した時はそこに留める。
+        ''' Enter で次のコントロールへ (フォームの KeyDown が Handled にしなかった時だけ)。Windows と同じく
+        ''' 次のコントロールに入る前にこのコントロールを検証し (Mono は次のコントロールを先に ActiveControl
+        ''' にする)、フォームの Validated がフォーカスを移した時はそこに留める。
         ''' </summary>
         Protected Overrides Sub OnKeyDown(ByVal e As KeyEventArgs)
             MyBase.OnKeyDown(e)
