@@ -725,7 +725,9 @@ Public Class frmH0501MZ_会計
         ' table's row order.
         Me.txtTender.Text = gdtbTENDER.Rows.Item(cboTender.SelectedIndex).Item("CD").ToString()
         Me.lblTenderNM.Text = gdtbTENDER.Rows.Item(cboTender.SelectedIndex).Item("NM").ToString()
-        Me.txtCredit.Focus()
+        ' While the list is open, DropDownClosed moves the focus; doing it here as well makes Mono
+        ' close the list, and narrow the combo, twice.
+        If Not Me.cboTender.DroppedDown Then Me.txtCredit.Focus()
     End Sub
 
 
@@ -750,7 +752,7 @@ Public Class frmH0501MZ_会計
         ' The same index rule applies to gdtbCREDIT.
         Me.txtCredit.Text = gdtbCREDIT.Rows.Item(cboCredit.SelectedIndex).Item("CD").ToString()
         Me.lblCreditNM.Text = gdtbCREDIT.Rows.Item(cboCredit.SelectedIndex).Item("NM").ToString()
-        Me.txt回数.Focus()
+        If Not Me.cboCredit.DroppedDown Then Me.txt回数.Focus()
     End Sub
 
     Private Sub cbo回数_MouseHover(sender As Object, e As EventArgs) Handles cbo回数.MouseHover
@@ -774,7 +776,7 @@ Public Class frmH0501MZ_会計
         ' The same index rule applies to gdtbKAISUU.
         Me.txt回数.Text = gdtbKAISUU.Rows.Item(cbo回数.SelectedIndex).Item("CD").ToString()
         Me.lbl回数NM.Text = gdtbKAISUU.Rows.Item(cbo回数.SelectedIndex).Item("NM").ToString()
-        Me.txt回数.Focus()
+        If Not Me.cbo回数.DroppedDown Then Me.txt回数.Focus()
     End Sub
 
 #End Region

@@ -88,17 +88,19 @@ Public Class 会計Tests
     Public Sub 一覧からコードと名称を選ぶ()
         Using ui As New 画面操作("新規")
             Dim frm = ui.fnc会計画面()
-            ' 一覧の項目をクリックした時の順: SelectionChangeCommitted、DropDownClosed
-            Dim fncEvent = Function(strName As String) GetType(ComboBox).GetMethod(strName, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            ' マウスで選ぶ時と同じ: フォーカスのある一覧を開き、項目の上でボタンを離す (一覧は Mono が閉じる)。各一覧で 2 回選ぶ
             For Each cbo In {frm.cboTender, frm.cboCredit, frm.cbo回数}
                 Dim intWidth = ui.fnc取得(Function() cbo.Width)
-                ui.sub操作(Sub() cbo.DroppedDown = True)
-                Assert.Equal(intWidth, ui.fnc取得(Function()
-                                                     cbo.SelectedIndex = cbo.Items.Count - 1
-                                                     fncEvent("OnSelectionChangeCommitted").Invoke(cbo, {EventArgs.Empty})
-                                                     fncEvent("OnDropDownClosed").Invoke(cbo, {EventArgs.Empty})
-                                                     Return cbo.Width
-                                                 End Function))
+                For Each intIndex In {1, cbo.Items.Count - 1}
+                    ui.sub操作(Sub() cbo.Focus())
+                    Assert.Equal({intWidth, intIndex}, ui.fnc取得(Function()
+                                                                     cbo.DroppedDown = True
+                                                                     Dim lst = CType(GetType(ComboBox).GetField("listbox_ctrl", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(cbo), Control)
+                                                                     Dim lp As New IntPtr(((cbo.ItemHeight * intIndex + cbo.ItemHeight \ 2) << 16) Or 5)
+                                                                     lst.WindowTarget.OnMessage(Message.Create(lst.Handle, &H202, IntPtr.Zero, lp))
+                                                                     Return {cbo.Width, cbo.SelectedIndex}
+                                                                 End Function))
+                Next
             Next
             Assert.Equal({"6", "ポイント", "4", "アメックス", "12", "１２回"},
                          ui.fnc取得(Function() {frm.txtTender.Text, frm.lblTenderNM.Text, frm.txtCredit.Text, frm.lblCreditNM.Text, frm.txt回数.Text, frm.lbl回数NM.Text}))
