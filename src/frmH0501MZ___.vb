@@ -802,9 +802,13 @@ Public Class frmH0501MZ_会計
 
 
         ' An amount larger than what remains is refused, so the remaining amount never goes below
-        ' zero.
+        ' zero. No amount is refused too, as on the Enter paths, so F5 to F10 add no 0 row.
         If decAmount < decInput Then
             strMsgBody = "残金額より大きな金額です。"
+            MessageBox.Show(strMsgBody, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
+        ElseIf decInput = 0 Then
+            strMsgBody = "金額の入力がありません。"
             MessageBox.Show(strMsgBody, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If

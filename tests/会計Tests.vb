@@ -242,6 +242,8 @@ Public Class 会計Tests
             ui.subF(5)
             Assert.Equal("残金額より大きな金額です。", ui.fncメッセージ())
             ui.sub操作(Sub() frm.txt金額.Text = "0")
+            ui.subF(5)
+            Assert.Equal("金額の入力がありません。", ui.fncメッセージ())
             ui.sub入力(frm.txtTender, "1")
             Assert.Equal("金額の入力がありません。", ui.fncメッセージ())
             Assert.Empty(fnc列(ui, frm, "TENDER"))
