@@ -422,9 +422,7 @@ Public Class Total
         ' psnebk 100 on 1000; a new Urkei of 950 gives SNebk 95 before rounding.
         Me.SNebk = If(urkei0 = 0D, 0D, fncRound(Me.Urkei * psnebk / urkei0, 0, gint値引端数処理))
         Me.Tax = Decimal.Zero
-        Dim r As Decimal
         If Not Me.Urkei = Decimal.Zero Then
-            r = Me.excludedUrkei - Math.Round(Me.SNebk * Me.excludedUrkei / Me.Urkei, MidpointRounding.AwayFromZero)
             For Each row As DataRow In amountDataTable.Rows
                 Dim rate As Decimal = CDec(row.Item("TaxRate"))
                 Dim amount As Decimal = CDec(row.Item("STaxedAmount"))

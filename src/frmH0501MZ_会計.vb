@@ -123,8 +123,7 @@ Public Class frmH0501MZ_会計
             ' The discount fields are locked again to match the tax-free state after loading.
             Me.LockSNebkAndTaxfree()
 
-            Dim strMsg As String = "訂正する行を 削除 して、再登録出来ます。"
-            cntFP.mcntFPstrMsg = strMsg '-----<< メッセージセット
+            cntFP.mcntFPstrMsg = "訂正する行を 削除 して、再登録出来ます。" '-----<< メッセージセット
             cntFP.cntsubFP_Disp(5)
 
             If (gintTrackingPro = 1) AndAlso (gintTrackingProCD > 0) Then
@@ -508,10 +507,9 @@ Public Class frmH0501MZ_会計
                 txt金額.Focus()
 
             ElseIf 0 < decInput Then
-                Dim strTender As String = Me.txtTender.Text
                 ' Tender 2 goes on to the card company and instalment fields; the row is added
                 ' from the instalment field.
-                If strTender = "2" Then
+                If Me.txtTender.Text = "2" Then
                     txtCredit.Focus()
                 Else
                     Me.lblTenderNM.Text = fncGetNM_MyTable(gdtbTENDER, fncCheck_CInt(txtTender.Text))
@@ -525,8 +523,7 @@ Public Class frmH0501MZ_会計
     End Sub
 
     Private Sub txtTender_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTender.Validated
-        Dim intTender As Integer = fncCheck_CInt(Me.txtTender.Text)
-        Me.lblTenderNM.Text = fncGetNM_MyTable(gdtbTENDER, intTender)
+        Me.lblTenderNM.Text = fncGetNM_MyTable(gdtbTENDER, fncCheck_CInt(Me.txtTender.Text))
     End Sub
     Private Sub txtCredit_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCredit.Validated
         If txtCredit.Text <> "" Then
@@ -583,8 +580,7 @@ Public Class frmH0501MZ_会計
     ''' on.
     ''' </summary>
     Private Sub btnToggleIppan_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnToggleIppan.Click, btnToggleSyomou.Click
-        Dim btn = TryCast(sender, Button)
-        If btn Is btnToggleIppan Then
+        If sender Is btnToggleIppan Then
             Me.Total.IppanOn = Not Me.Total.IppanOn
         Else
             Me.Total.SyomouOn = Not Me.Total.SyomouOn
@@ -861,10 +857,9 @@ Public Class frmH0501MZ_会計
     Private Sub dgv会計_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgv会計.CellClick
         ' Column 5 is the DELETE button column. A RowIndex of -1 is a header click and is ignored.
         If 0 < Me.dgv会計.RowCount AndAlso e.ColumnIndex = 5 AndAlso e.RowIndex >= 0 Then
-            Dim idx As Integer = e.RowIndex
             ' After a row is removed, IndicateAmount recomputes the remaining amount from the rows
             ' that are left.
-            Me.dgv会計.Rows.RemoveAt(idx)
+            Me.dgv会計.Rows.RemoveAt(e.RowIndex)
             IndicateAmount()
             LockSNebkAndTaxfree()
             txt金額.Focus()
@@ -877,8 +872,7 @@ Public Class frmH0501MZ_会計
         AndAlso 0 < Me.dgv会計.RowCount _
         AndAlso Me.dgv会計.CurrentCell.ColumnIndex = 5 _
         Then
-            Dim idx As Integer = Me.dgv会計.CurrentCell.RowIndex
-            Me.dgv会計.Rows.RemoveAt(idx)
+            Me.dgv会計.Rows.RemoveAt(Me.dgv会計.CurrentCell.RowIndex)
             IndicateAmount()
             LockSNebkAndTaxfree()
             txt金額.Focus()
@@ -922,7 +916,6 @@ Public Class frmH0501MZ_会計
 
         Dim decGrand As Decimal
         Dim i As Integer
-        Dim intDiff As Integer
 
         decGrand = 0
 
@@ -930,8 +923,6 @@ Public Class frmH0501MZ_会計
         ' column order that subAdd uses.
         For i = 2 To intReadMax
             Dim vntAddLine(6) As Object
-
-            intDiff = i - 1
 
             '区分が20を超える時消費税等の処理が入るため読み飛ばしにする。
             If gobjURTZ.mudtT(i).intDKUBN <= 20 Then
