@@ -855,8 +855,8 @@ Public Class frmH0501MZ_会計
     End Sub
 
     Private Sub dgv会計_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgv会計.CellClick
-        ' Column 5 is the DELETE button column. A RowIndex of -1 is a header click and is ignored.
-        If 0 < Me.dgv会計.RowCount AndAlso e.ColumnIndex = 5 AndAlso e.RowIndex >= 0 Then
+        ' A RowIndex of -1 is a header click and is ignored.
+        If 0 < Me.dgv会計.RowCount AndAlso e.ColumnIndex = Me.DELETE.Index AndAlso e.RowIndex >= 0 Then
             ' After a row is removed, IndicateAmount recomputes the remaining amount from the rows
             ' that are left.
             Me.dgv会計.Rows.RemoveAt(e.RowIndex)
@@ -870,7 +870,7 @@ Public Class frmH0501MZ_会計
     Private Sub dgv会計_KeyDown(sender As Object, e As KeyEventArgs) Handles dgv会計.KeyDown
         If e.KeyCode = Keys.Enter _
         AndAlso 0 < Me.dgv会計.RowCount _
-        AndAlso Me.dgv会計.CurrentCell.ColumnIndex = 5 _
+        AndAlso Me.dgv会計.CurrentCell.ColumnIndex = Me.DELETE.Index _
         Then
             Me.dgv会計.Rows.RemoveAt(Me.dgv会計.CurrentCell.RowIndex)
             IndicateAmount()
