@@ -777,7 +777,7 @@ Public Class frmH0501MZ_会計
 
 #End Region
 
-#Region " ロジック部 (実行処理んも追加する) "
+#Region " ロジック部 "
     ''' <summary>
     ''' This builds one row matching the grid's seven columns in order: TENDER, KINGAKU, CREDIT,
     ''' CREDIT_NM, KAISU, DELETE and DKUBN. The card columns are filled only for tender 2.

@@ -1,4 +1,4 @@
-''' <summary>会計画面の仕事 (SCOPE.md の 2 から 14)。例の伝票: 売価合計 10,260、消費税 100、伝票合計 10,360。</summary>
+''' <summary>会計画面の操作。例の伝票: 売価合計 10,260、消費税 100、伝票合計 10,360。</summary>
 Public Class 会計Tests
 
     Private Shared Function fnc列(ByVal ui As 画面操作, ByVal frm As frmH0501MZ_会計, ByVal strCol As String) As String()
@@ -265,7 +265,7 @@ Public Class 会計Tests
     <Fact>
     Public Sub 拒否_残金額がある実行()
         Using ui As New 画面操作("新規")
-            Dim frm = ui.fnc会計画面()
+            ui.fnc会計画面()
             ui.subF(12)
             Assert.Equal("残金額が ゼロ ではありません。  処理を中止します。", ui.fncメッセージ())
             Assert.NotNull(ui.fnc画面(Of frmH0501MZ_会計)())
